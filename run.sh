@@ -1,0 +1,97 @@
+#!/usr/bin/env bash
+# ./run.sh start : install what is missing, start PostgreSQL with the schema and the sample, build, serve the page.
+# ./run.sh test  : the same set-up, then the tests (they load the sample themselves); the host stops afterwards.
+set -euo pipefail
+cd "$(dirname "$0")"
+ROOT=$PWD RUN=$PWD/.run PORT=8080 FCGI=9000
+
+install() {
+    local need="" p
+    for p in mono-complete mono-fastcgi-server4 nginx-light postgresql binutils-mingw-w64-x86-64 libjs-jquery; do
+        dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
+    done
+    if [ -n "$need" ]; then
+        apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need
+    fi
+}
+
+database() {
+    local ver name
+    read -r ver name _ < <(pg_lsclusters -h | head -1)
+    echo "listen_addresses = '127.0.0.1'" > "/etc/postgresql/$ver/$name/conf.d/listen.conf"
+    pg_ctlcluster "$ver" "$name" status >/dev/null || pg_ctlcluster "$ver" "$name" start
+    su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname = 'cas'\"" | grep -q 1 ||
+        su postgres -c "psql -qc \"CREATE ROLE cas LOGIN PASSWORD 'cas'\""
+    su postgres -c "psql -tAc \"SELECT 1 FROM pg_database WHERE datname = 'cas'\"" | grep -q 1 ||
+        su postgres -c "createdb -O cas cas"
+    PGPASSWORD=cas psql -h 127.0.0.1 -U cas -d cas -q -v ON_ERROR_STOP=1 -f src/App_Data/schema.sql
+}
+
+stop_host() {
+    [ -f "$RUN/nginx.pid" ] && kill "$(cat "$RUN/nginx.pid")" 2>/dev/null || true
+    [ -f "$RUN/fastcgi.pid" ] && kill "$(cat "$RUN/fastcgi.pid")" 2>/dev/null || true
+    rm -f "$RUN/nginx.pid" "$RUN/fastcgi.pid"
+}
+
+# Debian's mono-fastcgi-server4 behind nginx, both on 127.0.0.1; nginx serves Debian's jQuery under /javascript/.
+host() {
+    stop_host
+    mkdir -p "$RUN"
+    cat > "$RUN/nginx.conf" <<CONF
+pid $RUN/nginx.pid;
+error_log $RUN/nginx.log;
+events {}
+http {
+    include /etc/nginx/mime.types;
+    access_log off;
+    server {
+        listen 127.0.0.1:$PORT;
+        root $ROOT/src;
+        location /javascript/ { alias /usr/share/javascript/; }
+        location / {
+            fastcgi_pass 127.0.0.1:$FCGI;
+            include /etc/nginx/fastcgi_params;
+            fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
+            fastcgi_param PATH_INFO "";
+        }
+    }
+}
+CONF
+    fastcgi-mono-server4 /applications=/:"$ROOT/src/" /socket=tcp:127.0.0.1:$FCGI > "$RUN/fastcgi.log" 2>&1 &
+    echo $! > "$RUN/fastcgi.pid"
+    nginx -c "$RUN/nginx.conf"
+    local i
+    for i in $(seq 60); do
+        curl -sf -o /dev/null "http://127.0.0.1:$PORT/NS/DietPendingList.aspx?Pt_No=P002&IpNo=IP002" && return 0
+        sleep 1
+    done
+    echo "the host did not answer; see $RUN/fastcgi.log" >&2
+    return 1
+}
+
+install
+database
+dotnet build src/App.vbproj
+case "${1:-}" in
+start)
+    PGPASSWORD=cas psql -h 127.0.0.1 -U cas -d cas -q -v ON_ERROR_STOP=1 -f src/App_Data/sample.sql
+    host
+    base="http://127.0.0.1:$PORT"
+    echo "Serving on $base (Ctrl+C stops it):"
+    echo "  12 pending diets:  $base/NS/DietPendingList.aspx?Pt_No=P001&IpNo=IP001"
+    echo "  none pending:      $base/NS/DietPendingList.aspx?Pt_No=P002&IpNo=IP002"
+    echo "  sign in first (stand-in), then the list:"
+    echo "                     $base/SignIn.ashx?UserCode=N01&ReturnUrl=/NS/DietPendingList.aspx%3FPt_No%3DP001%26IpNo%3DIP001"
+    trap stop_host EXIT
+    wait "$(cat "$RUN/fastcgi.pid")"
+    ;;
+test)
+    trap stop_host EXIT
+    host
+    dotnet test tests/Tests.vbproj
+    ;;
+*)
+    echo "usage: ./run.sh start|test" >&2
+    exit 2
+    ;;
+esac

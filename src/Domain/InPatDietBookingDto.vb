@@ -1,0 +1,8 @@
+Namespace Cylaza.Sysatro.CAS.Domain
+
+    Public Class InPatDietBookingDto
+        Public Property PatientNo As String
+        Public Property InPatNo As String
+    End Class
+
+End Namespace

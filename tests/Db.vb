@@ -1,0 +1,28 @@
+Imports System.Configuration
+Imports System.IO
+Imports Npgsql
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The database the page uses: the sample of src/App_Data loaded afresh, and a look at what is stored.
+Public Module Db
+
+    Public ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
+
+    ' Runs the SQL with values as @p0, @p1, ... and answers the first value it returns.
+    Public Function Scalar(ByVal sql As String, ByVal ParamArray values() As Object) As Object
+        Using con As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString), cmd As New NpgsqlCommand(sql, con)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("p" & i, values(i))
+            Next
+            con.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Public Sub LoadSample()
+        Scalar(File.ReadAllText(Path.Combine(Root, "src", "App_Data", "sample.sql")))
+    End Sub
+
+End Module
