@@ -430,7 +430,7 @@ Namespace ASP
             Dim toolDiv As New HtmlGenericControl("div")
             toolDiv.TemplateControl = Me
             DirectCast(toolDiv, IAttributeAccessor).SetAttribute("class", "ToolDiv")
-            DirectCast(toolDiv, IAttributeAccessor).SetAttribute("style", "position: fixed;box-sizing:border-box; border: 1px rgb(208, 210, 211) solid; bottom: -4px; text-align: right; background-color: rgb(240,240,240); box-sizing: border-box; left: 0px; width: 100%; padding: 10px;")
+            DirectCast(toolDiv, IAttributeAccessor).SetAttribute("style", "position: fixed;box-sizing:border-box; border: 1px rgb(208, 210, 211) solid; bottom: -4px; text-align: right; background-color: rgb(240,240,240); left: 0px; width: 100%; padding: 10px;")
             Dim saveButton As HtmlButton
             Dim patientHidden, ipHidden As HtmlInputHidden
             Dim parser As IParserAccessor = toolDiv
@@ -449,12 +449,9 @@ Namespace ASP
 
         <DebuggerNonUserCode>
         Private Sub __BuildControl__control11(__ctrl As Control)
-            Dim manager As ScriptManager
             Dim dataDiv, toolDiv As HtmlGenericControl
             Dim parser As IParserAccessor = __ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
-            manager = __BuildControlScriptManager1()
-            parser.AddParsedSubObject(manager)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    <div id=""divMessage"" class=""divNormalMessage"" style=""display: none"">" & vbCrLf & "                    </div>" & vbCrLf & "                    <div id=""divErrorMessage"">" & vbCrLf & "                    </div>" & vbCrLf & "                    "))
             dataDiv = __BuildControlDivData()
             parser.AddParsedSubObject(dataDiv)
@@ -478,10 +475,13 @@ Namespace ASP
             Dim form As New HtmlForm()
             DietPending = form
             form.ID = "DietPending"
+            Dim manager As ScriptManager
             Dim progress As UpdateProgress
             Dim panel As UpdatePanel
             Dim parser As IParserAccessor = form
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        <div id=""SummaryDiv"" style=""width: 99.8%;margin-left:1px; height: 500px; box-sizing: border-box; padding: 5px;"">" & vbCrLf & vbCrLf & vbCrLf & "            "))
+            manager = __BuildControlScriptManager1()
+            parser.AddParsedSubObject(manager)
             progress = __BuildControldivLoadMessage()
             parser.AddParsedSubObject(progress)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
