@@ -21,6 +21,10 @@ Public Class PageTests
                 Select m.Groups(1).Value & "/" & m.Groups(2).Value).ToList()
     End Function
 
+    Private Shared Function SaveButton(ByVal html As String) As String
+        Return Regex.Match(html, "<button[^>]*id=""btSave""[^>]*>").Value
+    End Function
+
     ' Posts the page's hidden fields back with an event on target and the given fields, as an async postback.
     Private Function PostBack(ByVal html As String, ByVal target As String, ByVal argument As String, ByVal ParamArray fields() As String) As String
         Dim form As New Dictionary(Of String, String)
@@ -47,12 +51,12 @@ Public Class PageTests
         Assert.Equal("Diabetic Diet/Lunch", Rows(html)(0))
         Assert.Contains(">34Y 2M</span>", html)
         Assert.DoesNotContain("No pending diets", html)
-        Assert.Matches("<button[^>]*id=""btSave""(?![^>]*disabled)", html)
+        Assert.DoesNotContain("disabled", SaveButton(html))
 
         html = _client.GetStringAsync("/NS/DietPendingList.aspx?Pt_No=P002&IpNo=IP002").Result
         Assert.Empty(Rows(html))
         Assert.Contains("No pending diets", html)
-        Assert.Matches("<button[^>]*disabled=""disabled""[^>]*id=""btSave""|<button[^>]*id=""btSave""[^>]*disabled", html)
+        Assert.Contains("disabled=""disabled""", SaveButton(html))
     End Sub
 
     <Fact>
