@@ -15,6 +15,11 @@ install() {
     fi
 }
 
+# Runs a SQL file as the page's database user.
+psql_file() {
+    PGPASSWORD=cas psql -h 127.0.0.1 -U cas -d cas -q -v ON_ERROR_STOP=1 -f "$1"
+}
+
 database() {
     local ver name
     read -r ver name _ < <(pg_lsclusters -h | head -1)
@@ -24,7 +29,7 @@ database() {
         su postgres -c "psql -qc \"CREATE ROLE cas LOGIN PASSWORD 'cas'\""
     su postgres -c "psql -tAc \"SELECT 1 FROM pg_database WHERE datname = 'cas'\"" | grep -q 1 ||
         su postgres -c "createdb -O cas cas"
-    PGPASSWORD=cas psql -h 127.0.0.1 -U cas -d cas -q -v ON_ERROR_STOP=1 -f src/App_Data/schema.sql
+    psql_file src/App_Data/schema.sql
 }
 
 stop_host() {
@@ -74,7 +79,7 @@ database
 dotnet build src/App.vbproj
 case "${1:-}" in
 start)
-    PGPASSWORD=cas psql -h 127.0.0.1 -U cas -d cas -q -v ON_ERROR_STOP=1 -f src/App_Data/sample.sql
+    psql_file src/App_Data/sample.sql
     host
     base="http://127.0.0.1:$PORT"
     echo "Serving on $base (Ctrl+C stops it):"

@@ -10,12 +10,9 @@ Public Module Db
 
     Public ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
 
-    ' Runs the SQL with values as @p0, @p1, ... and answers the first value it returns.
-    Public Function Scalar(ByVal sql As String, ByVal ParamArray values() As Object) As Object
+    ' Runs the SQL and answers the first value it returns.
+    Public Function Scalar(ByVal sql As String) As Object
         Using con As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString), cmd As New NpgsqlCommand(sql, con)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("p" & i, values(i))
-            Next
             con.Open()
             Return cmd.ExecuteScalar()
         End Using
