@@ -3,7 +3,7 @@
 # ./run.sh test  : the same set-up, then the tests (they load the sample themselves); the host stops afterwards.
 set -euo pipefail
 cd "$(dirname "$0")"
-ROOT=$PWD RUN=$PWD/.run PORT=8080 FCGI=9000
+ROOT=$PWD RUN=$PWD/.run PORT=8080 FCGI=9000 PGPORT=5433 PGDATA=/tmp/dietpendinglist-pg
 
 install() {
     local need="" p
@@ -17,18 +17,25 @@ install() {
 
 # Runs a SQL file as the page's database user.
 psql_file() {
-    PGPASSWORD=cas psql -h 127.0.0.1 -U cas -d cas -q -v ON_ERROR_STOP=1 -f "$1"
+    PGPASSWORD=cas psql -h 127.0.0.1 -p $PGPORT -U cas -d cas -q -v ON_ERROR_STOP=1 -f "$1"
 }
 
+as_postgres() {
+    su postgres -c "$*"
+}
+
+# A PostgreSQL cluster of the project's own on 127.0.0.1, made afresh on each run: no state that the machine's
+# own cluster was left in (a stale pid or socket lock file, an edited postgresql.conf) stands in its way.
 database() {
-    local ver name
-    read -r ver name _ < <(pg_lsclusters -h | head -1)
-    echo "listen_addresses = '127.0.0.1'" > "/etc/postgresql/$ver/$name/conf.d/listen.conf"
-    pg_ctlcluster "$ver" "$name" status >/dev/null || pg_ctlcluster "$ver" "$name" start
-    su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname = 'cas'\"" | grep -q 1 ||
-        su postgres -c "psql -qc \"CREATE ROLE cas LOGIN PASSWORD 'cas'\""
-    su postgres -c "psql -tAc \"SELECT 1 FROM pg_database WHERE datname = 'cas'\"" | grep -q 1 ||
-        su postgres -c "createdb -O cas cas"
+    local bin
+    bin=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -1)
+    [ -f "$PGDATA/postmaster.pid" ] && as_postgres "$bin/pg_ctl -D $PGDATA -m fast -t 10 stop" || true
+    rm -rf "$PGDATA"
+    install -d -o postgres -m 700 "$PGDATA"
+    as_postgres "$bin/initdb -D $PGDATA -U postgres -A trust --auth-host=scram-sha-256" >/dev/null
+    as_postgres "$bin/pg_ctl -D $PGDATA -l $PGDATA/log -w -o '-c listen_addresses=127.0.0.1 -p $PGPORT -k $PGDATA' start"
+    as_postgres "psql -h $PGDATA -p $PGPORT -qc \"CREATE ROLE cas LOGIN PASSWORD 'cas'\""
+    as_postgres "createdb -h $PGDATA -p $PGPORT -O cas cas"
     psql_file src/App_Data/schema.sql
 }
 
