@@ -87,6 +87,7 @@ Public Class NS_DietPendingList
             End If
         Catch ex As Exception
             objgen.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            objgen.RunScript(Me, "ShowError('Error','Failed to save');  ", True)
         End Try
 
     End Sub

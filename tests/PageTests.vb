@@ -87,13 +87,13 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub SaveFaultGoesToTheLogFile()
+    Public Sub SaveFaultIsReportedAndGoesToTheLogFile()
         Dim log As String = Path.Combine(Root, "src", "App_Data", "DietPending.log")
         Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
         Dim html As String = _client.GetStringAsync(PageUrl).Result
         Scalar("ALTER TABLE diet_booking RENAME TO diet_booking_gone")
         Try
-            Assert.DoesNotContain("ShowError(", PostBack(html, "btSave", "", "grdPatientsDiet$ctl02$chkMark"))
+            Assert.Contains("ShowError('Error','Failed to save')", PostBack(html, "btSave", "", "grdPatientsDiet$ctl02$chkMark"))
         Finally
             Scalar("ALTER TABLE diet_booking_gone RENAME TO diet_booking")
         End Try
