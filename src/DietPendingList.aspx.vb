@@ -36,7 +36,6 @@ Public Class NS_DietPendingList
     End Sub
 
     Public Sub GetAllPatientDiet()
-        Dim objgen As New GenFunction
         _dtPatientDiet = _InPatDietBooking.getDietPendingList(hdnPatientNo.Value, hdnIpNo.Value)
         If _dtPatientDiet IsNot Nothing AndAlso _dtPatientDiet.Rows.Count > 0 Then
             grdPatientsDiet.DataSource = _dtPatientDiet
